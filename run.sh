@@ -17,7 +17,7 @@ fi
 # PostgreSQL on 127.0.0.1, with the schema and seed loaded anew
 pg=$(ls /etc/postgresql | sort -n | tail -n 1)
 pg_ctlcluster "$pg" main status >/dev/null 2>&1 || pg_ctlcluster "$pg" main start </dev/null >/dev/null 2>&1
-runuser -u postgres -- psql -q -v ON_ERROR_STOP=1 <<'SQL'
+runuser -u postgres -- psql -q -v ON_ERROR_STOP=1 >/dev/null <<'SQL'
 SELECT pg_terminate_backend(pid) FROM pg_stat_activity WHERE datname = 'kitissue' AND pid <> pg_backend_pid();
 DROP DATABASE IF EXISTS kitissue;
 DROP ROLE IF EXISTS kitissue;
