@@ -57,7 +57,7 @@ http {
 CONF
 nginx -c /tmp/kitissue-nginx.conf </dev/null >/dev/null 2>&1
 for i in $(seq 60); do
-  curl -s -o /dev/null "http://127.0.0.1:$port/CSSD/CSSDKitIssue.aspx" && break
+  curl -sf -o /dev/null "http://127.0.0.1:$port/CSSD/CSSDKitIssue.aspx" && break
   sleep 1
 done
 echo "Kit Issue: open http://127.0.0.1:$port/SignIn.axd?UserCode=admin&HoCode=H1&OutletCode=CSSD"
