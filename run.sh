@@ -16,7 +16,11 @@ fi
 
 # PostgreSQL on 127.0.0.1, with the schema and seed loaded anew
 pg=$(ls /etc/postgresql | sort -n | tail -n 1)
-pg_ctlcluster "$pg" main status >/dev/null 2>&1 || pg_ctlcluster "$pg" main start </dev/null >/dev/null 2>&1
+for i in $(seq 30); do
+  pg_isready -q -h 127.0.0.1 && break
+  pg_ctlcluster "$pg" main status >/dev/null 2>&1 || pg_ctlcluster "$pg" main start </dev/null >/dev/null 2>&1 || true
+  sleep 1
+done
 runuser -u postgres -- psql -q -v ON_ERROR_STOP=1 >/dev/null <<'SQL'
 SELECT pg_terminate_backend(pid) FROM pg_stat_activity WHERE datname = 'kitissue' AND pid <> pg_backend_pid();
 DROP DATABASE IF EXISTS kitissue;
