@@ -477,6 +477,7 @@ Partial Class CSSD_CSSDKitIssue
 
         Catch ex As Exception
             dt.Dispose()
+            Throw
 
         End Try
     End Sub

@@ -1,6 +1,9 @@
 Imports System.Globalization
 Imports Cylaza.Mediware.CAS.Domain
 
+' One test at a time: a test may make a table unreadable for a moment.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>The jobs of the Kit Issue page through the running site, as a browser drives them.</summary>
 Public Class PageTests
     Private Shared Function Stock(ByVal kitCode As String, ByVal batchNo As String) As Decimal
@@ -123,5 +126,19 @@ Public Class PageTests
         Assert.Contains("$(document).ready(function() {   SetPagination();});", s.Page)
         s.Post("__EVENTTARGET", "BtnSearch", "hidOutletCode", "LAB", "hidtxtKitnameCode", "KIT002", "txtBatchName", "NOSUCH")
         Assert.Equal({"No Data found in given criteria"}, s.Messages)
+
+        ' A database failure during the search reaches BtnSearch's handler: the issued kits are made unreadable for a moment.
+        Using con As New Npgsql.NpgsqlConnection(Configuration.ConfigurationManager.ConnectionStrings("KitIssue").ConnectionString)
+            con.Open()
+            Dim cmd As New Npgsql.NpgsqlCommand("REVOKE SELECT ON issue_detail FROM kitissue", con)
+            cmd.ExecuteNonQuery()
+            Try
+                s.Post("__EVENTTARGET", "BtnSearch")
+                Assert.Equal({"Failed Search"}, s.Messages)
+            Finally
+                cmd.CommandText = "GRANT SELECT ON issue_detail TO kitissue"
+                cmd.ExecuteNonQuery()
+            End Try
+        End Using
     End Sub
 End Class
