@@ -271,7 +271,7 @@ Partial Class CSSD_CSSDKitIssue
             dto.IM_NO = IssueNo
             dto.UserCode = Session("UserCode").ToString
 
-            dto.Ou_COde = hidFrmOutCode.Value.Trim
+            dto.OU_CODE = hidFrmOutCode.Value.Trim
             dto.MultiHospitalCode = Session("HoCode").ToString
 
             _genFun.ConvertToDate(txtentdate.Value, dto.IssueDate, "dd/MM/yyyy")
@@ -289,7 +289,7 @@ Partial Class CSSD_CSSDKitIssue
                     objDeptIssueDet.ITC_DOCTYPE = CType(.Items(cnt).FindControl("hidDocType"), HtmlInputHidden).Value
                     objDeptIssueDet.ITC_SLNO = CType(.Items(cnt).FindControl("hidItcSlno"), HtmlInputHidden).Value
                     _genFun.ConvertToDate(CType(.Items(cnt).FindControl("hidDocDt"), HtmlInputHidden).Value, objDeptIssueDet.ITD_DOCDT, "dd/MM/yyyy")
-                    dtOutStock = DepIssueBll.GeCSSDBatchDetailsForMedicine(objDeptIssueDet.IT_CODE, hidFrmOutCode.Value.Trim)
+                    dtOutStock = DepIssueBll.GetCSSDBatchDetailsForMedicine(objDeptIssueDet.IT_CODE, hidFrmOutCode.Value.Trim)
                     Dim drOutbatch As DataRow
                     Dim criteria As String = "OU_CODE='" & hidFrmOutCode.Value.Trim & "' AND "
                     criteria += " IT_CODE= '" & objDeptIssueDet.IT_CODE & "' "
@@ -307,7 +307,7 @@ Partial Class CSSD_CSSDKitIssue
                         _genFun.ConvertToDate(CType(.Items(cnt).FindControl("hidExpDate"), HtmlInputHidden).Value, objDeptIssueDet.ITD_EXPDATE, "dd/MM/yyyy")
                         objDeptIssueDet.ITC_PURTYPE = CType(IIf(IsDBNull(drOutbatch("ITC_PURTYPE")), 0, drOutbatch("ITC_PURTYPE")), String)
                         objDeptIssueDet.OUC_STOCK = hidToOutCode.Attributes("data-oucstk")
-                        objDeptIssueDet.Ou_COde = Session("OutletCode").ToString
+                        objDeptIssueDet.OU_CODE = Session("OutletCode").ToString
                         objDeptIssueDet.ITN_MRP = CType(IIf(IsDBNull(drOutbatch("ITN_MRP")), 0, drOutbatch("ITN_MRP")), Double)
                         objDeptIssueDet.IDN_AMOUNT = objDeptIssueDet.IDN_QTY * objDeptIssueDet.ITN_MRP
                         objDeptIssueDet.ITN_ACTMRP = objDeptIssueDet.IDN_QTY * objDeptIssueDet.ITN_MRP
@@ -334,7 +334,7 @@ Partial Class CSSD_CSSDKitIssue
                         objDeptIssueDet.SU_CODE = CType(IIf(IsDBNull(drOutbatch("SU_CODE")), "", drOutbatch("SU_CODE")), String)
                         objDeptIssueDet.ITN_PACK = CType(drOutbatch("ITN_PACK"), Double)
                         objDeptIssueDet.TX_CODE = CType(drOutbatch("TX_CODE"), String)
-                        objDeptIssueDet.TXN_SLAPER = CType(drOutbatch("TXN_SALPER"), Double)
+                        objDeptIssueDet.TXN_SALPER = CType(drOutbatch("TXN_SALPER"), Double)
                         objDeptIssueDet.IMC_OUCODE = hidToOutCode.Value
 
                     End If
@@ -343,7 +343,7 @@ Partial Class CSSD_CSSDKitIssue
                 Next
             End With
             dto.IMN_AMOUNT = TotalAmount
-            Dim _Result As Boolean = DepIssueBll.SaveDepatmentIssue(dto, objDeptIssueDetList)
+            Dim _Result As Boolean = DepIssueBll.SaveDepartmentIssue(dto, objDeptIssueDetList)
             If _Result = False Then
 
                 _genFun.RunScript(Me, "ShowError('Warning','Insufficient Quantity On Batch')", False)

@@ -31,7 +31,7 @@ Public Class KitLookup
                     items.Add(New Dictionary(Of String, Object) From {{"label", r("ITC_DESC")}, {"code", r("IT_CODE")}})
                 Next
             Case "batch"
-                For Each r As DataRow In New DepartmentIssueBLL().GeCSSDBatchDetailsForMedicine(If(context.Request("kit"), ""), fromOutlet).Rows
+                For Each r As DataRow In New DepartmentIssueBLL().GetCSSDBatchDetailsForMedicine(If(context.Request("kit"), ""), fromOutlet).Rows
                     If r("ITC_BATCHNO").IndexOf(term, StringComparison.OrdinalIgnoreCase) >= 0 Then
                         items.Add(New Dictionary(Of String, Object) From {
                             {"label", r("ITC_BATCHNO") & "  Exp " & r("ITD_EXPDATE") & "  Qty " & r("ITN_QOH")}, {"value", r("ITC_BATCHNO")},

@@ -3,7 +3,7 @@ Namespace Cylaza.Mediware.CAS.Core
     ''' or one of its rows (kit, batch, stock document, quantity and rates).</summary>
     Public Class DepartmentIssueDto
         Public Property IM_NO As String
-        Public Property Ou_COde As String
+        Public Property OU_CODE As String
         Public Property IMC_OUCODE As String
         Public Property IssueDate As Date
         Public Property IMN_AMOUNT As Double
@@ -32,6 +32,6 @@ Namespace Cylaza.Mediware.CAS.Core
         Public Property MCC_BATCHRQD As String
         Public Property SU_CODE As String
         Public Property TX_CODE As String
-        Public Property TXN_SLAPER As Double
+        Public Property TXN_SALPER As Double
     End Class
 End Namespace

@@ -5,7 +5,7 @@ Namespace Cylaza.Mediware.CAS.Domain
     Public Class DepartmentIssueBLL
         ''' <summary>The batches of the kit at the outlet with stock on hand, one row per stock entry.
         ''' Document and expiry dates come as dd/MM/yyyy text.</summary>
-        Public Function GeCSSDBatchDetailsForMedicine(ByVal itCode As String, ByVal outletCode As String) As DataTable
+        Public Function GetCSSDBatchDetailsForMedicine(ByVal itCode As String, ByVal outletCode As String) As DataTable
             Return Fill("SELECT ou_code, it_code, itc_batchno, itc_docno, to_char(itd_docdt, 'DD/MM/YYYY') AS itd_docdt, itc_doctype, itc_slno, " &
                         "itn_loose, itn_prate, itc_purtype, itn_mrp, itc_mrptype, itn_strip, su_code, itn_pack, tx_code, txn_salper, " &
                         "to_char(itd_expdate, 'DD/MM/YYYY') AS itd_expdate, itn_qoh FROM batch_stock " &
@@ -20,14 +20,14 @@ Namespace Cylaza.Mediware.CAS.Domain
 
         ''' <summary>Stores the issue and its rows and lowers the batch stock of the From outlet, in one
         ''' transaction. False, with nothing stored, when a row asks more than its batch holds.</summary>
-        Public Function SaveDepatmentIssue(ByVal header As DepartmentIssueDto, ByVal rows As List(Of DepartmentIssueDto)) As Boolean
+        Public Function SaveDepartmentIssue(ByVal header As DepartmentIssueDto, ByVal rows As List(Of DepartmentIssueDto)) As Boolean
             Using con = Open(), tran = con.BeginTransaction()
                 Exec(con, "INSERT INTO issue_master (im_no, ou_code, imc_oucode, imd_date, imn_amount, usc_code, ho_code) VALUES (@no, @ou, @to, @dt, @amt, @usr, @ho)",
-                     "no", header.IM_NO, "ou", header.Ou_COde, "to", header.IMC_OUCODE, "dt", header.IssueDate, "amt", header.IMN_AMOUNT,
+                     "no", header.IM_NO, "ou", header.OU_CODE, "to", header.IMC_OUCODE, "dt", header.IssueDate, "amt", header.IMN_AMOUNT,
                      "usr", header.UserCode, "ho", header.MultiHospitalCode)
                 For i = 0 To rows.Count - 1
                     Dim r = rows(i)
-                    Dim keys() As Object = {"ou", header.Ou_COde, "it", r.IT_CODE, "b", r.ITC_BATCHNO, "dno", r.ITC_DOCNO, "ddt", r.ITD_DOCDT,
+                    Dim keys() As Object = {"ou", header.OU_CODE, "it", r.IT_CODE, "b", r.ITC_BATCHNO, "dno", r.ITC_DOCNO, "ddt", r.ITD_DOCDT,
                                             "dty", r.ITC_DOCTYPE, "sl", r.ITC_SLNO, "q", r.IDN_QTY}
                     If Exec(con, "UPDATE batch_stock SET itn_qoh = itn_qoh - @q WHERE ou_code = @ou AND it_code = @it AND itc_batchno = @b AND itc_docno = @dno " &
                             "AND itd_docdt = @ddt AND itc_doctype = @dty AND itc_slno = @sl AND itn_qoh >= @q", keys) = 0 Then

@@ -6,7 +6,7 @@ Public Class DataLayerTests
     Private ReadOnly Issues As New DepartmentIssueBLL
 
     Private Function Batch(ByVal kit As String, ByVal batchNo As String) As DataRow
-        Return Issues.GeCSSDBatchDetailsForMedicine(kit, "CSSD").Select("ITC_BATCHNO='" & batchNo & "'").FirstOrDefault
+        Return Issues.GetCSSDBatchDetailsForMedicine(kit, "CSSD").Select("ITC_BATCHNO='" & batchNo & "'").FirstOrDefault
     End Function
 
     ''' <summary>Header and one row, filled from the batch as the page fills them.</summary>
@@ -14,13 +14,13 @@ Public Class DataLayerTests
         Dim gen As New GenFunction
         Dim b = Batch(kit, batchNo)
         issueNo = Issues.GenerateIssueNo("CSSD")
-        Dim header As New DepartmentIssueDto With {.IM_NO = issueNo, .Ou_COde = "CSSD", .IMC_OUCODE = "ICU", .IssueDate = Today,
+        Dim header As New DepartmentIssueDto With {.IM_NO = issueNo, .OU_CODE = "CSSD", .IMC_OUCODE = "ICU", .IssueDate = Today,
             .UserCode = "tester", .MultiHospitalCode = "H1", .IMN_AMOUNT = qty * b("ITN_MRP")}
         Dim row As New DepartmentIssueDto With {.IM_NO = issueNo, .IT_CODE = kit, .ITC_BATCHNO = batchNo, .ITC_DOCNO = b("ITC_DOCNO"),
             .ITC_DOCTYPE = b("ITC_DOCTYPE"), .ITC_SLNO = b("ITC_SLNO"), .IDN_QTY = qty, .ITN_MRP = b("ITN_MRP"), .IDN_AMOUNT = qty * b("ITN_MRP")}
         gen.ConvertToDate(b("ITD_DOCDT"), row.ITD_DOCDT, "dd/MM/yyyy")
         gen.ConvertToDate(b("ITD_EXPDATE"), row.ITD_EXPDATE, "dd/MM/yyyy")
-        Return Issues.SaveDepatmentIssue(header, New List(Of DepartmentIssueDto) From {row})
+        Return Issues.SaveDepartmentIssue(header, New List(Of DepartmentIssueDto) From {row})
     End Function
 
     <Fact>

@@ -50,7 +50,7 @@ Public Class PageSession
 
     ''' <summary>Fills the entry line with a kit and one of its batches at the CSSD store, as the lists do.</summary>
     Public Function AddKit(ByVal kitCode As String, ByVal batchNo As String, ByVal qty As String) As String
-        Dim b = New DepartmentIssueBLL().GeCSSDBatchDetailsForMedicine(kitCode, "CSSD").Select("ITC_BATCHNO='" & batchNo & "'")(0)
+        Dim b = New DepartmentIssueBLL().GetCSSDBatchDetailsForMedicine(kitCode, "CSSD").Select("ITC_BATCHNO='" & batchNo & "'")(0)
         Dim kit = New CssdBLL().GetCSSDProducts(kitCode).Rows(0)("ITC_DESC")
         Return Click("imgAdd", Entry("hidFootKitCode"), kitCode, Entry("TxtKitName"), kit, Entry("TxtQty"), qty, Entry("TxtBatchList"), batchNo,
                      Entry("hidBExpDate"), b("ITD_EXPDATE"), Entry("hidBQty"), b("ITN_QOH").ToString, Entry("hidBDocDt"), b("ITD_DOCDT"),

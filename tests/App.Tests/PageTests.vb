@@ -7,7 +7,7 @@ Imports Cylaza.Mediware.CAS.Domain
 ''' <summary>The jobs of the Kit Issue page through the running site, as a browser drives them.</summary>
 Public Class PageTests
     Private Shared Function Stock(ByVal kitCode As String, ByVal batchNo As String) As Decimal
-        Return New DepartmentIssueBLL().GeCSSDBatchDetailsForMedicine(kitCode, "CSSD").Select("ITC_BATCHNO='" & batchNo & "'")(0)("ITN_QOH")
+        Return New DepartmentIssueBLL().GetCSSDBatchDetailsForMedicine(kitCode, "CSSD").Select("ITC_BATCHNO='" & batchNo & "'")(0)("ITN_QOH")
     End Function
 
     <Fact>
