@@ -23,8 +23,7 @@ Partial Class CSSD_CSSDKitIssue
             Try
                 Dim iss As New Cylaza.Mediware.CAS.Domain.DialysisBLL
 
-                Dim dtcssd As New DataTable
-                dtcssd = iss.GetOutlets(Session("OutletCode"), "C")
+                Dim dtcssd As DataTable = iss.GetOutlets(Session("OutletCode"), "C")
 
 
                 Dim ouname As String = ""
@@ -88,7 +87,6 @@ Partial Class CSSD_CSSDKitIssue
         dtMain.Columns.Add("Edited")
         dtMain.Columns.Add("ItcSlno")
         Dim drdel As DataRow
-        Dim Count As Integer = 0
         Dim MaxIndex As Integer = 0
         Select Case e.CommandName
             Case "AddRow"
@@ -139,7 +137,6 @@ Partial Class CSSD_CSSDKitIssue
                 Else
                     If dtMain.Select("KitCode='" & (CType(FootCtrl1.FindControl("hidFootKitCode"), HtmlInputHidden).Value) & "'" & " AND Batch='" & (CType(FootCtrl1.FindControl("TxtBatchList"), HtmlInputText).Value) & "'").Count = 0 Then
                         drdel = dtMain.NewRow
-                        Count = Count + 1
                         drdel("Saved") = 0
                         drdel("Removed") = 0
                         drdel("Edited") = 0
@@ -276,7 +273,7 @@ Partial Class CSSD_CSSDKitIssue
 
             _genFun.ConvertToDate(txtentdate.Value, dto.IssueDate, "dd/MM/yyyy")
             Dim TotalAmount As Double = 0
-            Dim dtOutStock As New DataTable
+            Dim dtOutStock As DataTable
 
             With RptKitDetails
 
@@ -383,8 +380,6 @@ Partial Class CSSD_CSSDKitIssue
     End Function
 
     Protected Sub ViewButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ViewButton.Click
-        Dim objGenFunc As New GenFunction
-        Dim dt As New DataTable
         txtIssueDateTo.Value = DateTime.Now.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
         txtIssueDateFrm.Value = DateTime.Now.AddDays(-10).ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
         If ViewButton.Text = "Back" Then
@@ -433,13 +428,13 @@ Partial Class CSSD_CSSDKitIssue
             End If
             sCriteria = " D.OU_CODE ='" & OutCode & "'"
 
-            If txtIssueDateFrm.Value.ToString = "" Then
+            If txtIssueDateFrm.Value = "" Then
                 RunScript("ShowError('Warning','Please Enter from Date')")
                 Exit Sub
             End If
             objGenFunc.ConvertToDate(txtIssueDateFrm.Value, fdate, "dd/MM/yyyy")
 
-            If txtIssueDateTo.Value.ToString = "" Then
+            If txtIssueDateTo.Value = "" Then
                 RunScript("ShowError('Warning','Please Enter To Date')")
                 Exit Sub
             End If
