@@ -1,5 +1,4 @@
 Option Strict Off
-Imports System.Data.SqlClient
 Imports System.Web.UI
 Imports System.Web.UI.HtmlControls
 Imports System.Web.UI.WebControls
