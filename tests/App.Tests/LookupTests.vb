@@ -4,7 +4,7 @@ Imports System.Web.Script.Serialization
 ''' <summary>The lists that the page's script asks of KitLookup.axd, through the running site.</summary>
 Public Class LookupTests
     Private Shared Function Lookup(ByVal s As PageSession, ByVal query As String) As List(Of Dictionary(Of String, Object))
-        Return New JavaScriptSerializer().Deserialize(Of List(Of Dictionary(Of String, Object)))(s.Get_("/CSSD/KitLookup.axd?" & query))
+        Return New JavaScriptSerializer().Deserialize(Of List(Of Dictionary(Of String, Object)))(s.Get("/CSSD/KitLookup.axd?" & query))
     End Function
 
     <Fact>

@@ -12,10 +12,10 @@ Public Class PageSession
     Public Page As String
 
     Public Sub New(ByVal outletCode As String)
-        Page = Get_("/SignIn.axd?UserCode=tester&HoCode=H1&OutletCode=" & outletCode)
+        Page = [Get]("/SignIn.axd?UserCode=tester&HoCode=H1&OutletCode=" & outletCode)
     End Sub
 
-    Public Function Get_(ByVal path As String) As String
+    Public Function [Get](ByVal path As String) As String
         Return Client.GetStringAsync(SiteUrl & path).Result
     End Function
 
