@@ -390,7 +390,7 @@ Partial Class CSSD_CSSDKitIssue
             txtIssueKitName.Value = ""
             txtBatchName.Value = ""
             hidOutletCode.Value = ""
-            txtIssueKitName.Value = ""
+            hidtxtKitnameCode.Value = ""
             btSave.Visible = True
         Else
             btSave.Visible = False

@@ -102,15 +102,22 @@ Public Class PageTests
     Public Sub SearchViewListsTheLastTenDaysAndBackReturns()
         Dim s As New PageSession("CSSD")
         s.AddKit("KIT002", "LB201", "1")
+        s.AddKit("KIT003", "SB301", "1")
         s.Post("btSavenew", "", "hidToOutCode", "LAB")
         s.Post("__EVENTTARGET", "ViewButton")
         Assert.Contains("value=""Back""", s.Page)
         Assert.Contains("id=""txtIssueDateFrm"" type=""text"" style=""width: 75%;"" value=""" & Now.AddDays(-10).ToString("dd/MM/yyyy", CultureInfo.InvariantCulture), s.Page)
         Assert.Contains("Labour Room", s.Page)
         Assert.DoesNotContain("id=""DataDiv""", s.Page)
+        s.Post("__EVENTTARGET", "BtnSearch", "txtIssueKitName", "Delivery Kit", "hidtxtKitnameCode", "KIT002")
+        Assert.DoesNotContain("Suture Kit", s.Page)
         s.Post("__EVENTTARGET", "ViewButton")
         Assert.Contains("id=""DataDiv""", s.Page)
         Assert.DoesNotContain("id=""DataDiv1""", s.Page)
+
+        ' Back empties the kit filter with its box: Search again lists the other kits' issues too.
+        s.Post("__EVENTTARGET", "ViewButton")
+        Assert.Contains("Suture Kit", s.Page)
     End Sub
 
     <Fact>
